@@ -36,10 +36,10 @@ Partial Class relatorios_rptControloExtrasAnual
         blnOcultarSaldoMensal = Not Val(LerCampoTabela("OpcoesCamposPessoal", "Ocultar", "OpcoesCamposPessoal.Opcao=" & intEsta_Opcao & " And OpcoesCamposPessoal.Campo='SaldoMensal' And OpcoesCamposPessoal.NumeroEmpregado=" & login.NumeroEmpregado, -1)) = 0
 
         If blnOcultarCentroCusto = True Then
-            ' Without the cost-centre column every later column moves one place left. indexValor
-            ' is not shifted.
+            ' Without the cost-centre column every later column moves one place left.
             indexAno = indexAno - 1
             indexInicial = indexInicial - 1
+            indexValor = indexValor - 1
         End If
 
         dt = DAL.OLEDB.LigacaoFastOLEDB.FastExecReader(Relatorios.LerSQL)
@@ -95,7 +95,7 @@ Partial Class relatorios_rptControloExtrasAnual
                 For I As Integer = indexAno + 2 To e.Row.Cells.Count - 3
                     ' The thirteen columns after indexAno+2 are green and the next fourteen are
                     ' IndianRed.
-                    If I > 4 And I <= indexAno + 2 + 13 Then e.Row.Cells(I).ForeColor = System.Drawing.Color.Green
+                    If I > indexAno + 2 And I <= indexAno + 2 + 13 Then e.Row.Cells(I).ForeColor = System.Drawing.Color.Green
                     If I > indexAno + 2 + 13 And I <= indexAno + 2 + 27 Then e.Row.Cells(I).ForeColor = System.Drawing.Color.IndianRed
 
                     If IsDate(e.Row.Cells(I).Text) And Len(e.Row.Cells(I).Text) > 6 And InStr(e.Row.Cells(I).Text, ":") <> 0 Then
@@ -114,8 +114,8 @@ Partial Class relatorios_rptControloExtrasAnual
                 Next
 
                 If e.Row.DataItem("SinalA") = -1 Then
-                    e.Row.Cells(4).ForeColor = System.Drawing.Color.Red
-                    e.Row.Cells(4).Text = "-" & StrTran(e.Row.Cells(4).Text, ChrW(160), "", 0, 0)
+                    e.Row.Cells(indexAno + 2).ForeColor = System.Drawing.Color.Red
+                    e.Row.Cells(indexAno + 2).Text = "-" & StrTran(e.Row.Cells(indexAno + 2).Text, ChrW(160), "", 0, 0)
                 End If
 
                 ' Two non-breaking spaces followed by 0:00 is a zero balance and never gets a
