@@ -8,7 +8,7 @@ dotnet build src/App.vbproj && dotnet build stubs/Stubs.vbproj
 service mariadb start
 mysql < src/schema.sql && mysql < stubs/ExtrasAnuais.sql
 mkdir -p run
-[ -f run/mono.pid ] && kill $(cat run/mono.pid run/nginx.pid) 2>/dev/null && sleep 1
+kill $(cat run/*.pid 2>/dev/null) 2>/dev/null && sleep 1
 MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$PWD" /socket=tcp:127.0.0.1:9000 >run/mono.log 2>&1 &
 echo $! >run/mono.pid
 nginx -p "$PWD/" -c nginx.conf >run/nginx.out 2>&1 &
