@@ -17,7 +17,7 @@ Partial Class relatorios_rptControloExtrasAnual
     Private ColunaValorVisivel As Boolean
 
     Protected Sub Page_Init(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Init
-        Me.Title.Remove(0)
+        Me.Title = Me.Title.Remove(0)
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -113,14 +113,14 @@ Partial Class relatorios_rptControloExtrasAnual
                     End If
                 Next
 
-                If e.Row.DataItem("SinalA") = -1 Then
+                If Not IsDBNull(e.Row.DataItem("SinalA")) AndAlso e.Row.DataItem("SinalA") = -1 Then
                     e.Row.Cells(indexAno + 2).ForeColor = System.Drawing.Color.Red
                     e.Row.Cells(indexAno + 2).Text = "-" & StrTran(e.Row.Cells(indexAno + 2).Text, ChrW(160), "", 0, 0)
                 End If
 
                 ' Two non-breaking spaces followed by 0:00 is a zero balance and never gets a
                 ' minus.
-                If e.Row.DataItem("Sinal") = -1 And e.Row.Cells(e.Row.Cells.Count - 3).Text <> ChrW(160) & ChrW(160) & "0:00" Then
+                If Not IsDBNull(e.Row.DataItem("Sinal")) AndAlso e.Row.DataItem("Sinal") = -1 And e.Row.Cells(e.Row.Cells.Count - 3).Text <> ChrW(160) & ChrW(160) & "0:00" Then
                     e.Row.Cells(e.Row.Cells.Count - 3).ForeColor = System.Drawing.Color.Red
                     e.Row.Cells(e.Row.Cells.Count - 3).Text = "-" & StrTran(e.Row.Cells(e.Row.Cells.Count - 3).Text, ChrW(160), "", 0, 0)
                 End If
