@@ -73,16 +73,16 @@ Partial Class relatorios_rptControloExtrasAnual
             If e.Row.RowType = DataControlRowType.Header Then
                 ' The last two columns are hidden, so the loop stops at the final visible column.
                 For I As Integer = indexAno + 2 To e.Row.Cells.Count - 3
-                    Dim Ano As Integer
+                    Dim Mes As Integer
                     If IsNumeric(e.Row.Cells(I).Text) Then
                         ' A header of 100 or more is divided by 100 and rounded before lookup, so
                         ' 1205 gives 12.
                         If e.Row.Cells(I).Text >= 100 Then
-                            Ano = e.Row.Cells(I).Text / 100
+                            Mes = e.Row.Cells(I).Text / 100
                         Else
-                            Ano = e.Row.Cells(I).Text
+                            Mes = e.Row.Cells(I).Text
                         End If
-                        e.Row.Cells(I).Text = descMes(Ano)
+                        e.Row.Cells(I).Text = descMes(Mes)
                     End If
                 Next
                 e.Row.Cells(e.Row.Cells.Count - 2).Visible = False
