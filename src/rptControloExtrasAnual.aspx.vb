@@ -53,12 +53,12 @@ Partial Class relatorios_rptControloExtrasAnual
 
     Protected Sub Cabecalho()
 
-        Dim int As Integer = Val(DAL.OLEDB.LigacaoFastOLEDB.FastExecScalar("Select sisConfiguracaoGeral.ImprimirLogo From sisConfiguracaoGeral Where sisConfiguracaoGeral.Codigo=1") & "")
+        Dim intImprimirLogo As Integer = Val(DAL.OLEDB.LigacaoFastOLEDB.FastExecScalar("Select sisConfiguracaoGeral.ImprimirLogo From sisConfiguracaoGeral Where sisConfiguracaoGeral.Codigo=1") & "")
 
         Me.lblCronos.Text = "Cronos®"
         Me.lblNomeEmpresa.Text = NomeEmpresa()
-        Me.lblNomeEmpresa.Visible = (int = 0 Or int = 2 Or int = 3 Or int = 5)
-        Me.ImgCabecalho.Visible = (int <> 0 And int <> 3)
+        Me.lblNomeEmpresa.Visible = (intImprimirLogo = 0 Or intImprimirLogo = 2 Or intImprimirLogo = 3 Or intImprimirLogo = 5)
+        Me.ImgCabecalho.Visible = (intImprimirLogo <> 0 And intImprimirLogo <> 3)
         If Me.ImgCabecalho.Visible Then
             If ExtrairImagem("Select CabecalhosRodapes.ObjectoStream As Imagem From CabecalhosRodapes Where CabecalhosRodapes.Codigo=2", Request.PhysicalApplicationPath & "Imagens\", "Logo.jpg") = False Then Me.ImgCabecalho.Visible = False
         End If
