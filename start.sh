@@ -4,7 +4,7 @@ set -e
 cd "$(dirname "$0")"
 pacotes="mono-complete mono-fastcgi-server4 nginx-light mariadb-server odbc-mariadb unixodbc"
 dpkg -s $pacotes >/dev/null 2>&1 || { apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y $pacotes; }
-dotnet build src/App.vbproj && dotnet build stubs/Stubs.vbproj
+dotnet build stubs/Stubs.vbproj
 service mariadb start
 mysql < src/schema.sql && mysql < stubs/ExtrasAnuais.sql
 mkdir -p run
